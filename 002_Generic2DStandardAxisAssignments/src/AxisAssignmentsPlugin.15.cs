@@ -425,6 +425,200 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 System.Threading.Thread.Sleep(1);
             }
         }
+        /// <summary>
+        /// Same procedure as axis 1, using the axis 5 DOF slots and the axis 5 filter fields.
+        /// </summary>
+        private void Start_OutputExtra3_Axis5()
+        {
+            Extra3_Filters_Axis5 = new Cls_Filters();
+
+            // The first axis 5 slot named "Extra3" wins. If none matches, the previous values are
+            // kept.
+            if ("Extra3" == MyForm._AxisAssignments._Axis5DOF1)
+            {
+                Extra3_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis5DOF2)
+            {
+                Extra3_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis5DOF3)
+            {
+                Extra3_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis5DOF4)
+            {
+                Extra3_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis5DOF5)
+            {
+                Extra3_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis5DOF6)
+            {
+                Extra3_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_TractionLoss;
+            }
+
+            // Washout gain takes precedence over traction loss, as for axis 1.
+            if ((Extra3_Filter_WashoutGain_Axis5 != 0))
+            {
+                Extra3_Filters_Axis5.StartWashout(Extra3_Filter_WashoutGain_Axis5, Extra3_Filter_WashoutReturn_Axis5);
+            }
+            else if ((Extra3_Filter_TractionLoss_Axis5 != 0))
+            {
+                Extra3_Filters_Axis5.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis5);
+            }
+
+            if ((Extra3_Filter_Smoothing_Axis5 != 0))
+            {
+                Extra3_Filters_Axis5.Smoothing_Start(Extra3_Filter_Smoothing_Axis5);
+            }
+            Output_Calulations_Running = true;
+
+            var oThread = new System.Threading.Thread(new System.Threading.ThreadStart(OutputExtra3_Axis5));
+            oThread.IsBackground = true;
+            oThread.Start();
+        }
+
+        /// <summary>
+        /// Axis 4 loop, with the same stage order and its own filter state. It stops when the
+        /// shared flag is cleared.
+        /// </summary>
+        private void OutputExtra3_Axis5()
+        {
+            while (Output_Calulations_Running)
+            {
+                Extra3_Output_Axis5 = _Extra3_Input;
+                Extra3_Output_Axis5 = Extra3_Filters_Axis5.DeadZone(Extra3_Output_Axis5, Extra3_Filter_DeadZone_Axis5);
+                Extra3_Output_Axis5 = Extra3_Filters_Axis5.Washout_SetGet(Extra3_Output_Axis5);
+                Extra3_Output_Axis5 = Extra3_Filters_Axis5.WashoutTractionLoss_SetGet(Extra3_Output_Axis5);
+                Extra3_Output_Axis5 = Extra3_Filters_Axis5.Smoothing(Extra3_Output_Axis5);
+
+                _OutputExtra3_Axis5 = Extra3_Output_Axis5;
+                System.Threading.Thread.Sleep(1);
+            }
+        }
+        /// <summary>
+        /// Same procedure as axis 1, using the axis 6 DOF slots and the axis 6 filter fields.
+        /// </summary>
+        private void Start_OutputExtra3_Axis6()
+        {
+            Extra3_Filters_Axis6 = new Cls_Filters();
+
+            // The first axis 6 slot named "Extra3" wins. If none matches, the previous values are
+            // kept.
+            if ("Extra3" == MyForm._AxisAssignments._Axis6DOF1)
+            {
+                Extra3_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis6DOF2)
+            {
+                Extra3_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis6DOF3)
+            {
+                Extra3_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis6DOF4)
+            {
+                Extra3_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis6DOF5)
+            {
+                Extra3_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
+            }
+            else if ("Extra3" == MyForm._AxisAssignments._Axis6DOF6)
+            {
+                Extra3_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
+                Extra3_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;
+                Extra3_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_Smoothing;
+                Extra3_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutReturn;
+                Extra3_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_TractionLoss;
+            }
+
+            // Washout gain takes precedence over traction loss, as for axis 1.
+            if ((Extra3_Filter_WashoutGain_Axis6 != 0))
+            {
+                Extra3_Filters_Axis6.StartWashout(Extra3_Filter_WashoutGain_Axis6, Extra3_Filter_WashoutReturn_Axis6);
+            }
+            else if ((Extra3_Filter_TractionLoss_Axis6 != 0))
+            {
+                Extra3_Filters_Axis6.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis6);
+            }
+
+            if ((Extra3_Filter_Smoothing_Axis6 != 0))
+            {
+                Extra3_Filters_Axis6.Smoothing_Start(Extra3_Filter_Smoothing_Axis6);
+            }
+            Output_Calulations_Running = true;
+
+            var oThread = new System.Threading.Thread(new System.Threading.ThreadStart(OutputExtra3_Axis6));
+            oThread.IsBackground = true;
+            oThread.Start();
+        }
+
+        /// <summary>
+        /// Axis 4 loop, with the same stage order and its own filter state. It stops when the
+        /// shared flag is cleared.
+        /// </summary>
+        private void OutputExtra3_Axis6()
+        {
+            while (Output_Calulations_Running)
+            {
+                Extra3_Output_Axis6 = _Extra3_Input;
+                Extra3_Output_Axis6 = Extra3_Filters_Axis6.DeadZone(Extra3_Output_Axis6, Extra3_Filter_DeadZone_Axis6);
+                Extra3_Output_Axis6 = Extra3_Filters_Axis6.Washout_SetGet(Extra3_Output_Axis6);
+                Extra3_Output_Axis6 = Extra3_Filters_Axis6.WashoutTractionLoss_SetGet(Extra3_Output_Axis6);
+                Extra3_Output_Axis6 = Extra3_Filters_Axis6.Smoothing(Extra3_Output_Axis6);
+
+                _OutputExtra3_Axis6 = Extra3_Output_Axis6;
+                System.Threading.Thread.Sleep(1);
+            }
+        }
     }
 
 }

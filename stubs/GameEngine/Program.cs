@@ -2,6 +2,9 @@
 // the engine itself is not part of this project. It creates the project's classes and calls them
 // as the engine would, and no more.
 using System;
+using System.Globalization;
+using System.Threading;
+using AxisAssignments_PluginAPI;
 
 namespace GameEngine
 {
@@ -15,8 +18,48 @@ namespace GameEngine
                 Console.WriteLine(new Log.cls_Reports().DisplayLog(DateTime.Parse(args[1]), DateTime.Parse(args[2])));
                 return 0;
             }
-            Console.Error.WriteLine("usage: GameEngine.exe log START STOP");
+            if (args.Length == 2 && args[0] == "run")
+            {
+                return Run(int.Parse(args[1]));
+            }
+            Console.Error.WriteLine("usage: GameEngine.exe log START STOP | run N");
             return 1;
+        }
+
+        // A game run: each line of standard input holds the nine forces
+        // (roll pitch heave yaw sway surge extra1 extra2 extra3, each -1..1).
+        static int Run(int number)
+        {
+            IPlugin_AxisAssignments axis = new Generic2DStandard_AxisAssignmentsPlugin.AxisAssignmentsPlugin();
+            axis.WhatAxisAssignments = number;
+            axis.StartUp();
+            axis.GetSettingsWindow();
+            if (!axis.GameStart())
+            {
+                Console.WriteLine("The axis-assignments plug-in did not start: no settings file for axis assignment " + number + ".");
+                axis.ShutDown();
+                return 1;
+            }
+            string line;
+            while ((line = Console.ReadLine()) != null)
+            {
+                double[] f = Array.ConvertAll(line.Split(new[] { ' ', '\t' }, StringSplitOptions.RemoveEmptyEntries), s => double.Parse(s, CultureInfo.InvariantCulture));
+                axis.Roll_Input = f[0];
+                axis.Pitch_Input = f[1];
+                axis.Heave_Input = f[2];
+                axis.Yaw_Input = f[3];
+                axis.Sway_Input = f[4];
+                axis.Surge_Input = f[5];
+                axis.Extra1_Input = f[6];
+                axis.Extra2_Input = f[7];
+                axis.Extra3_Input = f[8];
+                Thread.Sleep(50);
+                double[] axes = { axis.Axis1Output, axis.Axis2Output, axis.Axis3Output, axis.Axis4Output, axis.Axis5Output, axis.Axis6Output };
+                Console.WriteLine("axes: " + string.Join(" ", Array.ConvertAll(axes, v => v.ToString("0.0000", CultureInfo.InvariantCulture))));
+            }
+            axis.GameStop();
+            axis.ShutDown();
+            return 0;
         }
     }
 }
