@@ -49,11 +49,33 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         public object GetSettingsWindow()
         {
             string FilePath = SettingsFilePath();
+            MyForm._SettingsFilePath = FilePath;
             if (File.Exists(FilePath))
             {
                 MyForm.LoadSavedSettings(FilePath);
             }
+            else
+            {
+                ResetSettingsWindow();
+            }
             return MyForm;
+        }
+
+        public void ResetSettingsWindow()
+        {
+            MyForm.ClearSettingsWindow();
+            MyForm.LoadStrutureFromForm();
+            MyForm.CheckSaveButton();
+        }
+
+        public void SavePreset(string Name)
+        {
+            MyForm.SaveThisPreset(Name);
+        }
+
+        public void LoadPreset(string ProName)
+        {
+            MyForm.Load_Preset(ProName);
         }
 
         public bool Enable_AxisAssignments1

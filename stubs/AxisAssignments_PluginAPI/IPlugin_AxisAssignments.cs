@@ -15,6 +15,9 @@ namespace AxisAssignments_PluginAPI
         bool GameStart();
         void GameStop();
         object GetSettingsWindow();
+        void ResetSettingsWindow();
+        void SavePreset(string Name);
+        void LoadPreset(string ProName);
 
         double Roll_Input { set; }
         double Pitch_Input { set; }

@@ -4,6 +4,7 @@
 using System;
 using System.Globalization;
 using System.Threading;
+using System.Windows.Forms;
 using AxisAssignments_PluginAPI;
 
 namespace GameEngine
@@ -22,8 +23,37 @@ namespace GameEngine
             {
                 return Run(int.Parse(args[1]));
             }
-            Console.Error.WriteLine("usage: GameEngine.exe log START STOP | run N");
+            if (args.Length == 3 && args[0] == "settings" && args[1] == "axis")
+            {
+                IPlugin_AxisAssignments axis = new Generic2DStandard_AxisAssignmentsPlugin.AxisAssignmentsPlugin();
+                axis.WhatAxisAssignments = int.Parse(args[2]);
+                axis.StartUp();
+                ShowSettings((Control)axis.GetSettingsWindow(), axis.SavePreset, axis.LoadPreset, axis.ResetSettingsWindow);
+                axis.ShutDown();
+                return 0;
+            }
+            Console.Error.WriteLine("usage: GameEngine.exe log START STOP | run N | settings axis N");
             return 1;
+        }
+
+        // The engine's settings window: the plug-in's panel with a preset name and the preset and
+        // reset buttons.
+        static void ShowSettings(Control panel, Action<string> savePreset, Action<string> loadPreset, Action reset)
+        {
+            var form = new Form { Text = "Settings", ClientSize = new System.Drawing.Size(panel.Width, panel.Height + 40) };
+            var bar = new FlowLayoutPanel { Dock = DockStyle.Bottom, AutoSize = true };
+            var presetName = new TextBox { Width = 160 };
+            var savePresetButton = new Button { Text = "Save preset", AutoSize = true };
+            var loadPresetButton = new Button { Text = "Load preset", AutoSize = true };
+            var resetButton = new Button { Text = "Reset", AutoSize = true };
+            savePresetButton.Click += (s, e) => savePreset(presetName.Text);
+            loadPresetButton.Click += (s, e) => loadPreset(presetName.Text);
+            resetButton.Click += (s, e) => reset();
+            bar.Controls.AddRange(new Control[] { presetName, savePresetButton, loadPresetButton, resetButton });
+            panel.Dock = DockStyle.Fill;
+            form.Controls.Add(panel);
+            form.Controls.Add(bar);
+            Application.Run(form);
         }
 
         // A game run: each line of standard input holds the nine forces
