@@ -161,7 +161,7 @@ Public Class InterfacePlugin
 
     End Sub
 
-    Public Sub GameStop() Implements IPlugin_Interface.GameStop
+    Public Sub GameStop()
         MyMMFData._Axis1a = GetOutPut(0, OutputBits, OutputType)
         MyMMFData._Axis2a = GetOutPut(0, OutputBits, OutputType)
         MyMMFData._Axis3a = GetOutPut(0, OutputBits, OutputType)
@@ -503,7 +503,7 @@ Public Class InterfacePlugin
             Output = AsciiCodes.Item(LineNumber).ToString
         End If
 
-        If CharCode > 65535 Then
+        If CharCode > 65535 Or Output <> "" Then
             Dim DevideNumber As Double = (CharCode / 65536)
             If DevideNumber > 255 Then
                 DevideNumber = 255
@@ -517,7 +517,7 @@ Public Class InterfacePlugin
             Output = Output & AsciiCodes.Item(LineNumber).ToString
         End If
 
-        If CharCode > 255 Then
+        If CharCode > 255 Or Output <> "" Then
             Dim DevideNumber As Double = (CharCode / 256)
             If DevideNumber > 255 Then
                 DevideNumber = 255
@@ -560,7 +560,7 @@ Public Class InterfacePlugin
         End If
     End Function
 
-    Public Sub GameEnd()
+    Public Sub GameEnd() Implements IPlugin_Interface.GameStop
         If GameStarted_ProperSettings Then
             ' The flag is cleared first, so a repeated call does nothing while GameStop runs.
             GameStarted_ProperSettings = False
@@ -582,6 +582,7 @@ Public Class InterfacePlugin
         ' AsciiCodes is filled only through StartUp. Binary output indexes it, so this must run
         ' before GameStart when Binary is selected.
         StartUp()
+        MyForm._SettingsFilePath = FilePath
         If System.IO.File.Exists(FilePath) Then
             MyForm.LoadSavedSettings(FilePath)
         Else

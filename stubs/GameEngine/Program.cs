@@ -3,9 +3,12 @@
 // as the engine would, and no more.
 using System;
 using System.Globalization;
+using System.IO.MemoryMappedFiles;
+using System.Text;
 using System.Threading;
 using System.Windows.Forms;
 using AxisAssignments_PluginAPI;
+using Interface_PluginAPI;
 
 namespace GameEngine
 {
@@ -32,7 +35,16 @@ namespace GameEngine
                 axis.ShutDown();
                 return 0;
             }
-            Console.Error.WriteLine("usage: GameEngine.exe log START STOP | run N | settings axis N");
+            if (args.Length == 3 && args[0] == "settings" && args[1] == "memorymap")
+            {
+                IPlugin_Interface map = new MemoryMap_InterfacePlugin.InterfacePlugin();
+                map.WhatInterface = int.Parse(args[2]);
+                map.Initialize();
+                ShowSettings((Control)map.GetSettingsWindow(), map.SavePreset, map.LoadPreset, map.ResetSettingsWindow);
+                map.ShutDown();
+                return 0;
+            }
+            Console.Error.WriteLine("usage: GameEngine.exe log START STOP | run N | settings axis N | settings memorymap N");
             return 1;
         }
 
@@ -40,7 +52,7 @@ namespace GameEngine
         // reset buttons.
         static void ShowSettings(Control panel, Action<string> savePreset, Action<string> loadPreset, Action reset)
         {
-            var form = new Form { Text = "Settings", ClientSize = new System.Drawing.Size(panel.Width, panel.Height + 40) };
+            var form = new Form { Text = "Settings", ClientSize = new System.Drawing.Size(Math.Max(panel.Width, 440), panel.Height + 40) };
             var bar = new FlowLayoutPanel { Dock = DockStyle.Bottom, AutoSize = true };
             var presetName = new TextBox { Width = 160 };
             var savePresetButton = new Button { Text = "Save preset", AutoSize = true };
@@ -57,7 +69,8 @@ namespace GameEngine
         }
 
         // A game run: each line of standard input holds the nine forces
-        // (roll pitch heave yaw sway surge extra1 extra2 extra3, each -1..1).
+        // (roll pitch heave yaw sway surge extra1 extra2 extra3, each -1..1). Axis assignment N
+        // feeds the memory-map plug-in for interface N: 1 as the a values, 2 as the b values.
         static int Run(int number)
         {
             IPlugin_AxisAssignments axis = new Generic2DStandard_AxisAssignmentsPlugin.AxisAssignmentsPlugin();
@@ -69,6 +82,15 @@ namespace GameEngine
                 Console.WriteLine("The axis-assignments plug-in did not start: no settings file for axis assignment " + number + ".");
                 axis.ShutDown();
                 return 1;
+            }
+            IPlugin_Interface map = new MemoryMap_InterfacePlugin.InterfacePlugin();
+            map.WhatInterface = number;
+            map.Initialize();
+            var mapSettings = (MemoryMap_InterfacePlugin.UserControl_Settings)map.GetSettingsWindow();
+            bool mapStarted = map.GameStart();
+            if (!mapStarted)
+            {
+                Console.WriteLine("The memory-map plug-in did not start: no settings file for interface " + number + ".");
             }
             string line;
             while ((line = Console.ReadLine()) != null)
@@ -86,10 +108,33 @@ namespace GameEngine
                 Thread.Sleep(50);
                 double[] axes = { axis.Axis1Output, axis.Axis2Output, axis.Axis3Output, axis.Axis4Output, axis.Axis5Output, axis.Axis6Output };
                 Console.WriteLine("axes: " + string.Join(" ", Array.ConvertAll(axes, v => v.ToString("0.0000", CultureInfo.InvariantCulture))));
+                if (mapStarted)
+                {
+                    double[] a = number == 1 ? axes : new double[6];
+                    double[] b = number == 2 ? axes : new double[6];
+                    map.Game_SendValues(a[0], a[1], a[2], a[3], a[4], a[5], b[0], b[1], b[2], b[3], b[4], b[5]);
+                    Console.WriteLine("frame: " + ReadFrame(mapSettings._InterfaceSettings._Name));
+                }
             }
             axis.GameStop();
             axis.ShutDown();
+            map.GameStop();
+            map.ShutDown();
             return 0;
+        }
+
+        // What the motion controller reads: the shared-memory block's text up to "~E".
+        static string ReadFrame(string name)
+        {
+            using (var block = MemoryMappedFile.OpenExisting(name))
+            using (var view = block.CreateViewAccessor())
+            {
+                var bytes = new byte[view.Capacity];
+                view.ReadArray(0, bytes, 0, bytes.Length);
+                string text = Encoding.UTF8.GetString(bytes);
+                int end = text.IndexOf("~E", StringComparison.Ordinal);
+                return end < 0 ? text : text.Substring(0, end + 2);
+            }
         }
     }
 }
