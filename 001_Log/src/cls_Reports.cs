@@ -168,8 +168,9 @@ namespace Log
                                 hours++;
                             }
                             // Pads each column from the width of the previous value so counts line
-                            // up at column 29 and the time labels follow at fixed widths.
-                            ret += games[j].ToString() + open.ToString().PadLeft(29 - games[j].ToString().Length) + " Hours:".PadLeft(16-open.ToString().Length) + hours.ToString() + " Minutes:".PadLeft(11-hours.ToString().Length) + minutes.ToString() + " Seconds:".PadLeft(11-minutes.ToString().Length) + seconds.ToString() + "\r\n";
+                            // up at column 29 and the time labels follow at fixed widths; a longer
+                            // game name keeps one space before its count.
+                            ret += games[j].ToString() + open.ToString().PadLeft(Math.Max(29 - games[j].ToString().Length, open.ToString().Length + 1)) + " Hours:".PadLeft(16-open.ToString().Length) + hours.ToString() + " Minutes:".PadLeft(11-hours.ToString().Length) + minutes.ToString() + " Seconds:".PadLeft(11-minutes.ToString().Length) + seconds.ToString() + "\r\n";
                         }
                     }
                     

@@ -28,6 +28,7 @@ namespace Log.Tests
             File.WriteAllText(path,
                 "Date:2026-12-05 10:00:00, Version:1, GameName:Race, Hours:1, Minutes:50, Seconds:40\r\n" +
                 "Date:2026-12-07 11:00:00, Version:1, GameName:Fly, Hours:2, Minutes:0, Seconds:5\r\n" +
+                "Date:2026-12-08 12:00:00, Version:1, GameName:A Very Long Racing Game Name Here, Hours:0, Minutes:5, Seconds:0\r\n" +
                 "Date:2026-12-31 22:00:00, Version:1, GameName:Race, Hours:0, Minutes:20, Seconds:30\r\n" +
                 "Date:2026-11-30 10:00:00, Version:1, GameName:Fly, Hours:9, Minutes:9, Seconds:9\r\n" +
                 "broken line\r\n");
@@ -36,6 +37,7 @@ namespace Log.Tests
 
             Assert.Contains("Race                        2         Hours:2  Minutes:11 Seconds:10\r\n", report);
             Assert.Contains("Fly                         1         Hours:2  Minutes:0  Seconds:5\r\n", report);
+            Assert.Contains("A Very Long Racing Game Name Here 1         Hours:0  Minutes:5  Seconds:0\r\n", report);
             Assert.DoesNotContain("Hours:9", report);
             Assert.Contains("Log errors detected: 1\r\n", report);
             Assert.EndsWith("\nbroken line\r\n", report);
