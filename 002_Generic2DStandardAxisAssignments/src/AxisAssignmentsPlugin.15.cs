@@ -505,7 +505,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         }
 
         /// <summary>
-        /// Axis 4 loop, with the same stage order and its own filter state. It stops when the
+        /// Axis 5 loop, with the same stage order and its own filter state. It stops when the
         /// shared flag is cleared.
         /// </summary>
         private void OutputExtra3_Axis5()
@@ -602,7 +602,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         }
 
         /// <summary>
-        /// Axis 4 loop, with the same stage order and its own filter state. It stops when the
+        /// Axis 6 loop, with the same stage order and its own filter state. It stops when the
         /// shared flag is cleared.
         /// </summary>
         private void OutputExtra3_Axis6()
