@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic.CompilerServices;
 using System.Threading;
 using System.Windows.Forms;
 
@@ -21,37 +20,37 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // The DOF slots are tried in order 1 to 6, and the first slot naming "Sway" supplies
             // all five filter settings. A later slot also set to "Sway" is never read. The
             // comparison is case-sensitive, so "sway" does not match.
-            if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis5DOF1, false) == 0) {
+            if (MyForm._AxisAssignments._Axis5DOF1 == "Sway") {
                 Sway_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis5DOF2, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis5DOF2 == "Sway") {
                 Sway_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis5DOF3, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis5DOF3 == "Sway") {
                 Sway_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis5DOF4, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis5DOF4 == "Sway") {
                 Sway_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis5DOF5, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis5DOF5 == "Sway") {
                 Sway_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis5DOF6, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis5DOF6 == "Sway") {
                 Sway_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_Smoothing;
@@ -119,37 +118,37 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
             // First slot naming "Sway" wins; the match is case-sensitive, and later matching slots
             // are ignored.
-            if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis6DOF1, false) == 0) {
+            if (MyForm._AxisAssignments._Axis6DOF1 == "Sway") {
                 Sway_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis6DOF2, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis6DOF2 == "Sway") {
                 Sway_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis6DOF3, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis6DOF3 == "Sway") {
                 Sway_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis6DOF4, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis6DOF4 == "Sway") {
                 Sway_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis6DOF5, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis6DOF5 == "Sway") {
                 Sway_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_Smoothing;
                 Sway_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
                 Sway_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
-            } else if (Operators.CompareString("Sway", MyForm._AxisAssignments._Axis6DOF6, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis6DOF6 == "Sway") {
                 Sway_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
                 Sway_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;
                 Sway_Filter_Smoothing_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_Smoothing;
@@ -207,37 +206,37 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
             // First slot naming "Surge" supplies the settings, with a case-sensitive match. If
             // none matches, the fields keep their previous values.
-            if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis1DOF1, false) == 0) {
+            if (MyForm._AxisAssignments._Axis1DOF1 == "Surge") {
                 Surge_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis1DOF2, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis1DOF2 == "Surge") {
                 Surge_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis1DOF3, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis1DOF3 == "Surge") {
                 Surge_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis1DOF4, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis1DOF4 == "Surge") {
                 Surge_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis1DOF5, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis1DOF5 == "Surge") {
                 Surge_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis1DOF6, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis1DOF6 == "Surge") {
                 Surge_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_Smoothing;
@@ -290,37 +289,37 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
             // Slots are checked 1 to 6 with a case-sensitive compare; the first "Surge" match is
             // used.
-            if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis2DOF1, false) == 0) {
+            if (MyForm._AxisAssignments._Axis2DOF1 == "Surge") {
                 Surge_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis2DOF2, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis2DOF2 == "Surge") {
                 Surge_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis2DOF3, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis2DOF3 == "Surge") {
                 Surge_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis2DOF4, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis2DOF4 == "Surge") {
                 Surge_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis2DOF5, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis2DOF5 == "Surge") {
                 Surge_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_Smoothing;
                 Surge_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
-            } else if (Operators.CompareString("Surge", MyForm._AxisAssignments._Axis2DOF6, false) == 0) {
+            } else if (MyForm._AxisAssignments._Axis2DOF6 == "Surge") {
                 Surge_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;
                 Surge_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_Smoothing;

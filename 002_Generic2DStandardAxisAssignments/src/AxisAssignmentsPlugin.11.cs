@@ -13,11 +13,10 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // A fresh filter object is made on every start, so washout and smoothing state from an
             // earlier run never carries into this one.
             Surge_Filters_Axis3 = new Cls_Filters();
-            string strTemp = "Surge";
             // The slots are checked in order DOF1 to DOF6 and only the first slot holding exactly
-            // "Surge" supplies the settings. CompareOrdinal is case-sensitive, so "surge" does not
+            // "Surge" supplies the settings. The match is case-sensitive, so "surge" does not
             // match, and a null slot never matches.
-            if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis3DOF1) == 0)
+            if (MyForm._AxisAssignments._Axis3DOF1 == "Surge")
             {
                 // If no slot matches, none of these fields are assigned and they keep whatever
                 // values they already held.
@@ -27,7 +26,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis3DOF2) == 0)
+            else if (MyForm._AxisAssignments._Axis3DOF2 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
@@ -35,7 +34,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis3DOF3) == 0)
+            else if (MyForm._AxisAssignments._Axis3DOF3 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
@@ -43,7 +42,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis3DOF4) == 0)
+            else if (MyForm._AxisAssignments._Axis3DOF4 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
@@ -51,7 +50,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis3DOF5) == 0)
+            else if (MyForm._AxisAssignments._Axis3DOF5 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
@@ -59,7 +58,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis3DOF6) == 0)
+            else if (MyForm._AxisAssignments._Axis3DOF6 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
@@ -147,10 +146,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // This is a new filter object per start, so no state is carried over from a previous
             // run of Axis4.
             Surge_Filters_Axis4 = new Cls_Filters();
-            string strTemp = "Surge";
             // The first slot, from DOF1 to DOF6, whose name is exactly "Surge" supplies the Axis4
             // settings. When no slot matches, the fields keep their earlier values.
-            if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis4DOF1) == 0)
+            if (MyForm._AxisAssignments._Axis4DOF1 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
@@ -158,7 +156,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis4DOF2) == 0)
+            else if (MyForm._AxisAssignments._Axis4DOF2 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
@@ -166,7 +164,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis4DOF3) == 0)
+            else if (MyForm._AxisAssignments._Axis4DOF3 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
@@ -174,7 +172,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis4DOF4) == 0)
+            else if (MyForm._AxisAssignments._Axis4DOF4 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
@@ -182,7 +180,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis4DOF5) == 0)
+            else if (MyForm._AxisAssignments._Axis4DOF5 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
@@ -190,7 +188,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis4DOF6) == 0)
+            else if (MyForm._AxisAssignments._Axis4DOF6 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;
@@ -264,8 +262,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Surge_Filters_Axis5 = new Cls_Filters();
             // The matching for Axis5 is the same as for the other axes: an exact ordinal match on
             // "Surge", first slot wins, and no match leaves the fields unchanged.
-            string strTemp = "Surge";
-            if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis5DOF1) == 0)
+            if (MyForm._AxisAssignments._Axis5DOF1 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
@@ -273,7 +270,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis5DOF2) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF2 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
@@ -281,7 +278,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis5DOF3) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF3 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
@@ -289,7 +286,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis5DOF4) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF4 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
@@ -297,7 +294,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis5DOF5) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF5 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
@@ -305,7 +302,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis5DOF6) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF6 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
@@ -377,8 +374,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Surge_Filters_Axis6 = new Cls_Filters();
             // For Axis6, the first exact "Surge" slot supplies the settings. Without a match, the
             // previous field values remain.
-            string strTemp = "Surge";
-            if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis6DOF1) == 0)
+            if (MyForm._AxisAssignments._Axis6DOF1 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
@@ -386,7 +382,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis6DOF2) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF2 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
@@ -394,7 +390,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis6DOF3) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF3 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
@@ -402,7 +398,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis6DOF4) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF4 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
@@ -410,7 +406,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis6DOF5) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF5 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
@@ -418,7 +414,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Surge_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
                 Surge_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
             }
-            else if (string.CompareOrdinal(strTemp, MyForm._AxisAssignments._Axis6DOF6) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF6 == "Surge")
             {
                 Surge_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
                 Surge_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;

@@ -1,7 +1,6 @@
 using System.Threading;
 using System.Windows.Forms;
 using AxisAssignments_PluginAPI;
-using CompilerServices = Microsoft.VisualBasic.CompilerServices;
 
 namespace Generic2DStandard_AxisAssignmentsPlugin
 {
@@ -17,11 +16,10 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 			// A fresh Cls_Filters is made on every start, so filter state held in the previous
 			// instance is not carried into the new run.
 			Extra1_Filters_Axis5 = new Cls_Filters();
-			string text = "Extra1";
 			// The DOF slots are checked in order 1 to 6 and the first slot whose name equals
-			// "Extra1" wins. The final false argument makes the comparison case-sensitive. If no
+			// "Extra1" wins. The comparison is case-sensitive. If no
 			// slot matches, the settings fields keep whatever values they held before this call.
-			if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis5DOF1, false) == 0)
+			if (MyForm._AxisAssignments._Axis5DOF1 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
@@ -29,7 +27,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis5DOF2, false) == 0)
+			else if (MyForm._AxisAssignments._Axis5DOF2 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
@@ -37,7 +35,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis5DOF3, false) == 0)
+			else if (MyForm._AxisAssignments._Axis5DOF3 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
@@ -45,7 +43,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis5DOF4, false) == 0)
+			else if (MyForm._AxisAssignments._Axis5DOF4 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
@@ -53,7 +51,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis5DOF5, false) == 0)
+			else if (MyForm._AxisAssignments._Axis5DOF5 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
@@ -61,7 +59,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis5DOF6, false) == 0)
+			else if (MyForm._AxisAssignments._Axis5DOF6 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
@@ -132,10 +130,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 		private void Start_OutputExtra1_Axis6()
 		{
 			Extra1_Filters_Axis6 = new Cls_Filters();
-			string text = "Extra1";
 			// Slots are matched in order 1 to 6, case-sensitively. With no match, the Axis6
 			// settings fields keep their earlier values.
-			if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis6DOF1, false) == 0)
+			if (MyForm._AxisAssignments._Axis6DOF1 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
@@ -143,7 +140,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis6DOF2, false) == 0)
+			else if (MyForm._AxisAssignments._Axis6DOF2 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
@@ -151,7 +148,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis6DOF3, false) == 0)
+			else if (MyForm._AxisAssignments._Axis6DOF3 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
@@ -159,7 +156,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis6DOF4, false) == 0)
+			else if (MyForm._AxisAssignments._Axis6DOF4 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
@@ -167,7 +164,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis6DOF5, false) == 0)
+			else if (MyForm._AxisAssignments._Axis6DOF5 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
@@ -175,7 +172,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra1_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
 				Extra1_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis6DOF6, false) == 0)
+			else if (MyForm._AxisAssignments._Axis6DOF6 == "Extra1")
 			{
 				Extra1_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
 				Extra1_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;
@@ -230,10 +227,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 		private void Start_OutputExtra2_Axis1()
 		{
 			Extra2_Filters_Axis1 = new Cls_Filters();
-			string text = "Extra2";
 			// First matching slot from 1 to 6 wins, compared case-sensitively. With no match, the
 			// earlier Extra2 axis 1 settings are kept.
-			if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis1DOF1, false) == 0)
+			if (MyForm._AxisAssignments._Axis1DOF1 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
@@ -241,7 +237,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis1DOF2, false) == 0)
+			else if (MyForm._AxisAssignments._Axis1DOF2 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
@@ -249,7 +245,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis1DOF3, false) == 0)
+			else if (MyForm._AxisAssignments._Axis1DOF3 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
@@ -257,7 +253,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis1DOF4, false) == 0)
+			else if (MyForm._AxisAssignments._Axis1DOF4 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
@@ -265,7 +261,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis1DOF5, false) == 0)
+			else if (MyForm._AxisAssignments._Axis1DOF5 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
@@ -273,7 +269,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis1DOF6, false) == 0)
+			else if (MyForm._AxisAssignments._Axis1DOF6 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
@@ -325,10 +321,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 		private void Start_OutputExtra2_Axis2()
 		{
 			Extra2_Filters_Axis2 = new Cls_Filters();
-			string text = "Extra2";
 			// Slots are checked in order with a case-sensitive compare. With no match, the
 			// previous Axis2 settings remain in effect.
-			if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis2DOF1, false) == 0)
+			if (MyForm._AxisAssignments._Axis2DOF1 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
@@ -336,7 +331,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis2DOF2, false) == 0)
+			else if (MyForm._AxisAssignments._Axis2DOF2 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
@@ -344,7 +339,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis2DOF3, false) == 0)
+			else if (MyForm._AxisAssignments._Axis2DOF3 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
@@ -352,7 +347,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis2DOF4, false) == 0)
+			else if (MyForm._AxisAssignments._Axis2DOF4 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
@@ -360,7 +355,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis2DOF5, false) == 0)
+			else if (MyForm._AxisAssignments._Axis2DOF5 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
@@ -368,7 +363,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
 				Extra2_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
 			}
-			else if (CompilerServices.Operators.CompareString(text, MyForm._AxisAssignments._Axis2DOF6, false) == 0)
+			else if (MyForm._AxisAssignments._Axis2DOF6 == "Extra2")
 			{
 				Extra2_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
 				Extra2_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;

@@ -1,6 +1,4 @@
-using Microsoft.VisualBasic;
 using System.Threading;
-using static Microsoft.VisualBasic.CompilerServices.Conversions;
 
 namespace Generic2DStandard_AxisAssignmentsPlugin
 {
@@ -12,14 +10,10 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // from an earlier run of this axis.
             Extra2_Filters_Axis3 = new Cls_Filters();
 
-            string MotionExtra2_Input_String = "Extra2";
-
-
-
             // The six DOF slots of axis 3 are tested in order from 1 to 6, and the first slot
             // named "Extra2" supplies all five filter settings. If the channel is in more than one
             // slot, the later slots are ignored. A null slot name counts as no match.
-            if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis3DOF1 ?? ""))
+            if (MyForm._AxisAssignments._Axis3DOF1 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutGain;
@@ -27,7 +21,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis3DOF2 ?? ""))
+            else if (MyForm._AxisAssignments._Axis3DOF2 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
@@ -35,7 +29,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis3DOF3 ?? ""))
+            else if (MyForm._AxisAssignments._Axis3DOF3 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
@@ -43,7 +37,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis3DOF4 ?? ""))
+            else if (MyForm._AxisAssignments._Axis3DOF4 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
@@ -51,7 +45,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis3DOF5 ?? ""))
+            else if (MyForm._AxisAssignments._Axis3DOF5 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
@@ -59,7 +53,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis3DOF6 ?? ""))
+            else if (MyForm._AxisAssignments._Axis3DOF6 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
@@ -135,13 +129,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // A fresh filter object per start resets washout and smoothing state for axis 4.
             Extra2_Filters_Axis4 = new Cls_Filters();
 
-            string MotionExtra2_Input_String = "Extra2";
-
-
-
             // Same slot search as axis 3, applied to the DOF slots of axis 4. The first slot named
             // "Extra2" wins, and null slots never match.
-            if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis4DOF1 ?? ""))
+            if (MyForm._AxisAssignments._Axis4DOF1 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
@@ -149,7 +139,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis4DOF2 ?? ""))
+            else if (MyForm._AxisAssignments._Axis4DOF2 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
@@ -157,7 +147,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis4DOF3 ?? ""))
+            else if (MyForm._AxisAssignments._Axis4DOF3 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
@@ -165,7 +155,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis4DOF4 ?? ""))
+            else if (MyForm._AxisAssignments._Axis4DOF4 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
@@ -173,7 +163,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis4DOF5 ?? ""))
+            else if (MyForm._AxisAssignments._Axis4DOF5 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
@@ -181,7 +171,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis4DOF6 ?? ""))
+            else if (MyForm._AxisAssignments._Axis4DOF6 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;
@@ -245,13 +235,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // A new filter object is made, so axis 5 starts with no leftover filter state.
             Extra2_Filters_Axis5 = new Cls_Filters();
 
-            string MotionExtra2_Input_String = "Extra2";
-
-
-
             // The slot search for axis 5 follows the same rule: DOF1 to DOF6 in order, first match
             // only.
-            if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis5DOF1 ?? ""))
+            if (MyForm._AxisAssignments._Axis5DOF1 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
@@ -259,7 +245,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis5DOF2 ?? ""))
+            else if (MyForm._AxisAssignments._Axis5DOF2 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
@@ -267,7 +253,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis5DOF3 ?? ""))
+            else if (MyForm._AxisAssignments._Axis5DOF3 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
@@ -275,7 +261,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis5DOF4 ?? ""))
+            else if (MyForm._AxisAssignments._Axis5DOF4 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
@@ -283,7 +269,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis5DOF5 ?? ""))
+            else if (MyForm._AxisAssignments._Axis5DOF5 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
@@ -291,7 +277,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis5DOF6 ?? ""))
+            else if (MyForm._AxisAssignments._Axis5DOF6 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
@@ -355,13 +341,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // Filter state for axis 6 is rebuilt on every start.
             Extra2_Filters_Axis6 = new Cls_Filters();
 
-            string MotionExtra2_Input_String = "Extra2";
-
-
-
             // The axis 6 slot search reads the settings from the first DOF slot named "Extra2".
             // Null slots and later duplicates have no effect.
-            if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis6DOF1 ?? ""))
+            if (MyForm._AxisAssignments._Axis6DOF1 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
@@ -369,7 +351,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis6DOF2 ?? ""))
+            else if (MyForm._AxisAssignments._Axis6DOF2 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
@@ -377,7 +359,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis6DOF3 ?? ""))
+            else if (MyForm._AxisAssignments._Axis6DOF3 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
@@ -385,7 +367,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis6DOF4 ?? ""))
+            else if (MyForm._AxisAssignments._Axis6DOF4 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
@@ -393,7 +375,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis6DOF5 ?? ""))
+            else if (MyForm._AxisAssignments._Axis6DOF5 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
@@ -401,7 +383,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Extra2_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
                 Extra2_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
             }
-            else if ((MotionExtra2_Input_String ?? "") == (MyForm._AxisAssignments._Axis6DOF6 ?? ""))
+            else if (MyForm._AxisAssignments._Axis6DOF6 == "Extra2")
             {
                 Extra2_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
                 Extra2_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;

@@ -2,9 +2,7 @@ using System.Windows.Forms;
 using System.IO.Ports;
 using System.Xml.Serialization;
 
-using Microsoft.VisualBasic.CompilerServices;
 using AxisAssignments_PluginAPI;
-using Microsoft.VisualBasic;
 
 namespace Generic2DStandard_AxisAssignmentsPlugin
 {

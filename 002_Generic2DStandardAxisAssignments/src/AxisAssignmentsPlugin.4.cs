@@ -1,5 +1,4 @@
 using AxisAssignments_PluginAPI;
-using Microsoft.VisualBasic.CompilerServices;
 using System.Threading;
 using System.Windows.Forms;
 
@@ -18,12 +17,11 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 			// A fresh filter object is created on every start, so washout and smoothing state from
 			// an earlier run is not carried over.
 			this.Roll_Filters_Axis5 = new Cls_Filters();
-			string text = "Roll";
 			// The slots are checked in order from DOF1 to DOF6, and the first slot holding exactly
 			// "Roll" supplies every filter setting. A later slot that also holds "Roll" is
-			// ignored. The compare is binary (case-sensitive), so "roll" does not match, and a
-			// null slot compares as an empty string instead of throwing.
-			if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis5DOF1, false) == 0)
+			// ignored. The compare is case-sensitive, so "roll" does not match, and a null slot
+			// does not match either.
+			if (this.MyForm._AxisAssignments._Axis5DOF1 == "Roll")
 			{
 				// If no slot holds "Roll", none of these assignments run, and the five
 				// Roll_Filter_*_Axis5 fields keep whatever values they already had.
@@ -33,7 +31,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis5DOF2, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis5DOF2 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
@@ -41,7 +39,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis5DOF3, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis5DOF3 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
@@ -49,7 +47,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis5DOF4, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis5DOF4 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
@@ -57,7 +55,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis5DOF5, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis5DOF5 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
@@ -65,7 +63,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis5DOF6, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis5DOF6 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis5 = this.MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
@@ -137,10 +135,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 		private void Start_OutputRoll_Axis6()
 		{
 			this.Roll_Filters_Axis6 = new Cls_Filters();
-			string text = "Roll";
 			// The first of DOF1 to DOF6 that holds exactly "Roll" wins, with a case-sensitive
 			// compare. If none match, the Roll_Filter_*_Axis6 fields keep their earlier values.
-			if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis6DOF1, false) == 0)
+			if (this.MyForm._AxisAssignments._Axis6DOF1 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
@@ -148,7 +145,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis6DOF2, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis6DOF2 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
@@ -156,7 +153,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis6DOF3, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis6DOF3 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
@@ -164,7 +161,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis6DOF4, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis6DOF4 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
@@ -172,7 +169,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis6DOF5, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis6DOF5 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
@@ -180,7 +177,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Roll_Filter_WashoutReturn_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
 				this.Roll_Filter_TractionLoss_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis6DOF6, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis6DOF6 == "Roll")
 			{
 				this.Roll_Filter_DeadZone_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
 				this.Roll_Filter_WashoutGain_Axis6 = this.MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;
@@ -238,11 +235,10 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 		private void Start_OutputPitch_Axis1()
 		{
 			this.Pitch_Filters_Axis1 = new Cls_Filters();
-			string text = "Pitch";
 			// The first of DOF1 to DOF6 that holds exactly "Pitch" wins, with a case-sensitive
-			// compare. A null slot compares as empty and does not match. If no slot matches, the
+			// compare. A null slot does not match. If no slot matches, the
 			// Pitch_Filter_*_Axis1 fields keep their prior values.
-			if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis1DOF1, false) == 0)
+			if (this.MyForm._AxisAssignments._Axis1DOF1 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
@@ -250,7 +246,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis1DOF2, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis1DOF2 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
@@ -258,7 +254,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis1DOF3, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis1DOF3 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
@@ -266,7 +262,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis1DOF4, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis1DOF4 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
@@ -274,7 +270,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis1DOF5, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis1DOF5 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
@@ -282,7 +278,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis1DOF6, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis1DOF6 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis1 = this.MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
@@ -341,10 +337,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 		private void Start_OutputPitch_Axis2()
 		{
 			this.Pitch_Filters_Axis2 = new Cls_Filters();
-			string text = "Pitch";
 			// The first slot from DOF1 to DOF6 that holds exactly "Pitch" supplies the settings.
 			// If none match, the earlier values remain.
-			if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis2DOF1, false) == 0)
+			if (this.MyForm._AxisAssignments._Axis2DOF1 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
@@ -352,7 +347,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis2DOF2, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis2DOF2 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
@@ -360,7 +355,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis2DOF3, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis2DOF3 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
@@ -368,7 +363,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis2DOF4, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis2DOF4 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
@@ -376,7 +371,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis2DOF5, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis2DOF5 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
@@ -384,7 +379,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				this.Pitch_Filter_WashoutReturn_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
 				this.Pitch_Filter_TractionLoss_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
 			}
-			else if (Operators.CompareString(text, this.MyForm._AxisAssignments._Axis2DOF6, false) == 0)
+			else if (this.MyForm._AxisAssignments._Axis2DOF6 == "Pitch")
 			{
 				this.Pitch_Filter_DeadZone_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
 				this.Pitch_Filter_WashoutGain_Axis2 = this.MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;

@@ -1,6 +1,5 @@
 using System.Threading;
 using AxisAssignments_PluginAPI;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace Generic2DStandard_AxisAssignmentsPlugin;
 
@@ -15,11 +14,10 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
         // A fresh filter object is created on every start, so any washout or smoothing state left
         // over from a previous run is dropped before the settings are read.
         Heave_Filters_Axis1 = new Cls_Filters();
-        var argleft = "Heave";
         // The first DOF slot of this axis whose name equals "Heave" supplies the filter settings;
         // later slots are not checked once one matches. If no slot matches, the settings keep
         // whatever values they already held, and the filter object is still new.
-        if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis1DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis1DOF1 == "Heave")
         {
             Heave_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
@@ -27,7 +25,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis1DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis1DOF2 == "Heave")
         {
             Heave_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
@@ -35,7 +33,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis1DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis1DOF3 == "Heave")
         {
             Heave_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
@@ -43,7 +41,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis1DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis1DOF4 == "Heave")
         {
             Heave_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
@@ -51,7 +49,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis1DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis1DOF5 == "Heave")
         {
             Heave_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
@@ -59,7 +57,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis1DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis1DOF6 == "Heave")
         {
             Heave_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
@@ -124,8 +122,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
     private void Start_OutputHeave_Axis2()
     {
         Heave_Filters_Axis2 = new Cls_Filters();
-        var argleft = "Heave";
-        if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis2DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis2DOF1 == "Heave")
         {
             Heave_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
@@ -133,7 +130,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis2DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis2DOF2 == "Heave")
         {
             Heave_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
@@ -141,7 +138,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis2DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis2DOF3 == "Heave")
         {
             Heave_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
@@ -149,7 +146,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis2DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis2DOF4 == "Heave")
         {
             Heave_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
@@ -157,7 +154,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis2DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis2DOF5 == "Heave")
         {
             Heave_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
@@ -165,7 +162,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis2DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis2DOF6 == "Heave")
         {
             Heave_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;
@@ -210,8 +207,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
     private void Start_OutputHeave_Axis3()
     {
         Heave_Filters_Axis3 = new Cls_Filters();
-        var argleft = "Heave";
-        if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis3DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis3DOF1 == "Heave")
         {
             Heave_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutGain;
@@ -219,7 +215,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis3DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF2 == "Heave")
         {
             Heave_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
@@ -227,7 +223,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis3DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF3 == "Heave")
         {
             Heave_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
@@ -235,7 +231,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis3DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF4 == "Heave")
         {
             Heave_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
@@ -243,7 +239,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis3DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF5 == "Heave")
         {
             Heave_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
@@ -251,7 +247,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis3DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF6 == "Heave")
         {
             Heave_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
@@ -296,8 +292,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
     private void Start_OutputHeave_Axis4()
     {
         Heave_Filters_Axis4 = new Cls_Filters();
-        var argleft = "Heave";
-        if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis4DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis4DOF1 == "Heave")
         {
             Heave_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
@@ -305,7 +300,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis4DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF2 == "Heave")
         {
             Heave_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
@@ -313,7 +308,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis4DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF3 == "Heave")
         {
             Heave_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
@@ -321,7 +316,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis4DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF4 == "Heave")
         {
             Heave_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
@@ -329,7 +324,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis4DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF5 == "Heave")
         {
             Heave_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
@@ -337,7 +332,7 @@ public partial class AxisAssignmentsPlugin : IPlugin_AxisAssignments
             Heave_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
             Heave_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString(argleft, MyForm._AxisAssignments._Axis4DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF6 == "Heave")
         {
             Heave_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
             Heave_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;

@@ -1,7 +1,6 @@
 using System.Linq;
 using System.Threading;
 using System.Windows.Forms;
-using Microsoft.VisualBasic.CompilerServices;
 using AxisAssignments_PluginAPI;
 
 namespace Generic2DStandard_AxisAssignmentsPlugin
@@ -29,11 +28,10 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
 			//get filter settings from user form via public variable
 			//and assign to Inputyaw_FilterName for your own code use
-			string _SoftwareOutput = "Heave";
-            // The comparison is case-sensitive because the text-compare argument is false. Only
+            // The comparison is case-sensitive. Only
             // the first slot whose assignment is exactly "Heave" supplies the settings. If no slot
             // matches, the five filter fields keep whatever values they already held.
-            if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis5DOF1, false) == 0)
+            if (MyForm._AxisAssignments._Axis5DOF1 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
@@ -41,7 +39,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis5DOF2, false) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF2 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
@@ -49,7 +47,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
 				Heave_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis5DOF3, false) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF3 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
@@ -57,7 +55,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis5DOF4, false) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF4 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
@@ -65,7 +63,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis5DOF5, false) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF5 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
@@ -73,7 +71,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis5DOF6, false) == 0)
+            else if (MyForm._AxisAssignments._Axis5DOF6 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
@@ -157,10 +155,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
 			//get filter settings from user form via public variable
 			//and assign to Inputyaw_FilterName for your own code use
-			string _SoftwareOutput = "Heave";
             // This uses the same case-sensitive, first-match-wins rule as axis 5. If no slot is
             // assigned "Heave", the previous field values are kept.
-            if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis6DOF1, false) == 0)
+            if (MyForm._AxisAssignments._Axis6DOF1 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
@@ -168,7 +165,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis6DOF2, false) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF2 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
@@ -176,7 +173,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
 				Heave_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis6DOF3, false) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF3 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
@@ -184,7 +181,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis6DOF4, false) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF4 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
@@ -192,7 +189,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis6DOF5, false) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF5 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
@@ -200,7 +197,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Heave_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
                 Heave_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis6DOF6, false) == 0)
+            else if (MyForm._AxisAssignments._Axis6DOF6 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
                 Heave_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;
@@ -275,10 +272,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
 			//get filter settings from user form via public variable
 			//and assign to Inputyaw_FilterName for your own code use
-			string _SoftwareOutput = "Yaw";
             // The match is case-sensitive against "Yaw", and only the first matching slot is used.
             // If none matches, the earlier values are left in place.
-            if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis1DOF1, false) == 0)
+            if (MyForm._AxisAssignments._Axis1DOF1 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
@@ -286,7 +282,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis1DOF2, false) == 0)
+            else if (MyForm._AxisAssignments._Axis1DOF2 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
@@ -294,7 +290,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis1DOF3, false) == 0)
+            else if (MyForm._AxisAssignments._Axis1DOF3 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
@@ -302,7 +298,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis1DOF4, false) == 0)
+            else if (MyForm._AxisAssignments._Axis1DOF4 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
@@ -310,7 +306,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
 				Yaw_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis1DOF5, false) == 0)
+            else if (MyForm._AxisAssignments._Axis1DOF5 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
@@ -318,7 +314,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
 				Yaw_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis1DOF6, false) == 0)
+            else if (MyForm._AxisAssignments._Axis1DOF6 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
@@ -393,10 +389,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
 			//get filter settings from user form via public variable
 			//and assign to Inputyaw_FilterName for your own code use
-			string _SoftwareOutput = "Yaw";
             // The match is case-sensitive against "Yaw", with the first matching slot winning.
             // Unmatched slots leave the prior field values untouched.
-            if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis2DOF1, false) == 0)
+            if (MyForm._AxisAssignments._Axis2DOF1 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
@@ -404,7 +399,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis2DOF2, false) == 0)
+            else if (MyForm._AxisAssignments._Axis2DOF2 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
@@ -412,7 +407,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis2DOF3, false) == 0)
+            else if (MyForm._AxisAssignments._Axis2DOF3 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
@@ -420,7 +415,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
 				Yaw_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis2DOF4, false) == 0)
+            else if (MyForm._AxisAssignments._Axis2DOF4 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
@@ -428,7 +423,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis2DOF5, false) == 0)
+            else if (MyForm._AxisAssignments._Axis2DOF5 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
@@ -436,7 +431,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                 Yaw_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
                 Yaw_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
             }
-            else if (Operators.CompareString(_SoftwareOutput, MyForm._AxisAssignments._Axis2DOF6, false) == 0)
+            else if (MyForm._AxisAssignments._Axis2DOF6 == "Yaw")
             {
                 Yaw_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
                 Yaw_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;

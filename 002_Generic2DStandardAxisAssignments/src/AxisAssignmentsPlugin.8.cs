@@ -1,7 +1,6 @@
 using AxisAssignments_PluginAPI;
 using System.Windows.Forms;
 using System.Threading;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace Generic2DStandard_AxisAssignmentsPlugin
 {
@@ -16,7 +15,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         // Slots are tested in order DOF1 to DOF6 with a case-sensitive compare, so only the first
         // slot named exactly "Yaw" supplies the settings. If no slot matches, the Axis3 filter
         // fields keep whatever values they already held.
-        if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis3DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis3DOF1 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutGain;
@@ -24,7 +23,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis3DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF2 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
@@ -32,7 +31,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis3DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF3 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
@@ -40,7 +39,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis3DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF4 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
@@ -48,7 +47,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis3DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF5 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
@@ -56,7 +55,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis3DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis3DOF6 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
@@ -147,7 +146,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         Yaw_Filters_Axis4 = new Cls_Filters();        
         // Same rule as Axis3: the first DOF slot named exactly "Yaw" wins. With no match, the
         // previous Axis4 settings are kept.
-        if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis4DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis4DOF1 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
@@ -155,7 +154,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis4DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF2 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
@@ -163,7 +162,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis4DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF3 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
@@ -171,7 +170,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis4DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF4 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
@@ -179,7 +178,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis4DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF5 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
@@ -187,7 +186,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis4DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis4DOF6 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;
@@ -273,7 +272,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         Yaw_Filters_Axis5 = new Cls_Filters();        
         // The first DOF slot named exactly "Yaw" supplies the Axis5 settings. Without a match, the
         // earlier values remain.
-        if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis5DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis5DOF1 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutGain;
@@ -281,7 +280,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis5DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis5DOF2 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutGain;
@@ -289,7 +288,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis5DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis5DOF3 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutGain;
@@ -297,7 +296,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis5DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis5DOF4 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutGain;
@@ -305,7 +304,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis5DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis5DOF5 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutGain;
@@ -313,7 +312,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis5 = MyForm._AxisAssignments._Axis5_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis5DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis5DOF6 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis5 = MyForm._AxisAssignments._Axis5_DOF6_Filter_WashoutGain;
@@ -398,7 +397,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         Yaw_Filters_Axis6 = new Cls_Filters();        
         // The first slot named exactly "Yaw" wins. If none match, the Axis6 fields keep their
         // prior values.
-        if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis6DOF1, false) == 0)
+        if (MyForm._AxisAssignments._Axis6DOF1 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutGain;
@@ -406,7 +405,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF1_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis6DOF2, false) == 0)
+        else if (MyForm._AxisAssignments._Axis6DOF2 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutGain;
@@ -414,7 +413,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF2_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis6DOF3, false) == 0)
+        else if (MyForm._AxisAssignments._Axis6DOF3 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutGain;
@@ -422,7 +421,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF3_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis6DOF4, false) == 0)
+        else if (MyForm._AxisAssignments._Axis6DOF4 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutGain;
@@ -430,7 +429,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF4_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis6DOF5, false) == 0)
+        else if (MyForm._AxisAssignments._Axis6DOF5 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutGain;
@@ -438,7 +437,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Yaw_Filter_WashoutReturn_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_WashoutReturn;
             Yaw_Filter_TractionLoss_Axis6 = MyForm._AxisAssignments._Axis6_DOF5_Filter_TractionLoss;
         }
-        else if (Operators.CompareString("Yaw", MyForm._AxisAssignments._Axis6DOF6, false) == 0)
+        else if (MyForm._AxisAssignments._Axis6DOF6 == "Yaw")
         {
             Yaw_Filter_DeadZone_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_DeadZone;
             Yaw_Filter_WashoutGain_Axis6 = MyForm._AxisAssignments._Axis6_DOF6_Filter_WashoutGain;

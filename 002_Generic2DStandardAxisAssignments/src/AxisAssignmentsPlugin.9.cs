@@ -18,46 +18,45 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Sway_Filters_Axis1 = new Cls_Filters();
 
             {
-                string Filter = "Sway";
                 // The slots are checked in order from DOF1 to DOF6, and the first slot named
-                // "Sway" wins; any later duplicate is ignored. The third argument of CompareString
-                // is false, so the match is case-sensitive: "sway" does not match.
-                if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis1DOF1, false) == 0) 
+                // "Sway" wins; any later duplicate is ignored. The match is case-sensitive: "sway"
+                // does not match.
+                if (MyForm._AxisAssignments._Axis1DOF1 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis1DOF2, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis1DOF2 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis1DOF3, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis1DOF3 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis1DOF4, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis1DOF4 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis1DOF5, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis1DOF5 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis1DOF6, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis1DOF6 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
@@ -144,43 +143,42 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Sway_Filters_Axis2 = new Cls_Filters();
 
             {
-                string Filter = "Sway";
-                if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis2DOF1, false) == 0) 
+                if (MyForm._AxisAssignments._Axis2DOF1 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis2DOF2, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis2DOF2 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis2DOF3, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis2DOF3 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis2DOF4, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis2DOF4 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis2DOF5, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis2DOF5 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis2DOF6, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis2DOF6 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;
@@ -242,43 +240,42 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Sway_Filters_Axis3 = new Cls_Filters();
 
             {
-                string Filter = "Sway";
-                if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis3DOF1, false) == 0) 
+                if (MyForm._AxisAssignments._Axis3DOF1 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis3DOF2, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis3DOF2 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis3DOF3, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis3DOF3 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis3DOF4, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis3DOF4 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis3DOF5, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis3DOF5 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis3DOF6, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis3DOF6 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
@@ -338,43 +335,42 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             Sway_Filters_Axis4 = new Cls_Filters();
 
             {
-                string Filter = "Sway";
-                if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis4DOF1, false) == 0) 
+                if (MyForm._AxisAssignments._Axis4DOF1 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis4DOF2, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis4DOF2 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis4DOF3, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis4DOF3 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis4DOF4, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis4DOF4 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis4DOF5, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis4DOF5 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
                     Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_Smoothing;
                     Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
                     Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
-                } else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(Filter, MyForm._AxisAssignments._Axis4DOF6, false) == 0) 
+                } else if (MyForm._AxisAssignments._Axis4DOF6 == "Sway") 
                 {
                     Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
                     Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;
