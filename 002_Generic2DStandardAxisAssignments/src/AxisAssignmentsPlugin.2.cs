@@ -1,5 +1,4 @@
 using System.Windows.Forms;
-using System.IO.Ports;
 using System.Xml.Serialization;
 
 using AxisAssignments_PluginAPI;

@@ -1,6 +1,5 @@
 using System.Windows.Forms;
 using AxisAssignments_PluginAPI;
-using System.IO.Ports;
 using System.Threading;
 
 
@@ -1462,44 +1461,44 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
                 if (axis1)
                 {
-                    Thread thArduino = new Thread(new ThreadStart(this.Axis1_Calulations));
-                    thArduino.IsBackground = true;
-                    thArduino.Start();
+                    Thread Axis_Calculation_Thread = new Thread(new ThreadStart(this.Axis1_Calulations));
+                    Axis_Calculation_Thread.IsBackground = true;
+                    Axis_Calculation_Thread.Start();
                 }
 
                 if (axis2)
                 {
-                    Thread thArduino = new Thread(new ThreadStart(this.Axis2_Calulations));
-                    thArduino.IsBackground = true;
-                    thArduino.Start();
+                    Thread Axis_Calculation_Thread = new Thread(new ThreadStart(this.Axis2_Calulations));
+                    Axis_Calculation_Thread.IsBackground = true;
+                    Axis_Calculation_Thread.Start();
                 }
 
                 if (axis3)
                 {
-                    Thread thArduino = new Thread(new ThreadStart(this.Axis3_Calulations));
-                    thArduino.IsBackground = true;
-                    thArduino.Start();
+                    Thread Axis_Calculation_Thread = new Thread(new ThreadStart(this.Axis3_Calulations));
+                    Axis_Calculation_Thread.IsBackground = true;
+                    Axis_Calculation_Thread.Start();
                 }
 
                 if (axis4)
                 {
-                    Thread thArduino = new Thread(new ThreadStart(this.Axis4_Calulations));
-                    thArduino.IsBackground = true;
-                    thArduino.Start();
+                    Thread Axis_Calculation_Thread = new Thread(new ThreadStart(this.Axis4_Calulations));
+                    Axis_Calculation_Thread.IsBackground = true;
+                    Axis_Calculation_Thread.Start();
                 }
 
                 if (axis5)
                 {
-                    Thread thArduino = new Thread(new ThreadStart(this.Axis5_Calulations));
-                    thArduino.IsBackground = true;
-                    thArduino.Start();
+                    Thread Axis_Calculation_Thread = new Thread(new ThreadStart(this.Axis5_Calulations));
+                    Axis_Calculation_Thread.IsBackground = true;
+                    Axis_Calculation_Thread.Start();
                 }
 
                 if (axis6)
                 {
-                    Thread thArduino = new Thread(new ThreadStart(this.Axis6_Calulations));
-                    thArduino.IsBackground = true;
-                    thArduino.Start();
+                    Thread Axis_Calculation_Thread = new Thread(new ThreadStart(this.Axis6_Calulations));
+                    Axis_Calculation_Thread.IsBackground = true;
+                    Axis_Calculation_Thread.Start();
                 }
             }
         }
