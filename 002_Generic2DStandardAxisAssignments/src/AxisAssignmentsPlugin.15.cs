@@ -73,18 +73,18 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // Washout and traction loss are exclusive. A nonzero washout gain wins, and the
             // traction-loss setting is then ignored even if it is also nonzero. With both at zero,
             // neither is started.
-            if ((Extra3_Filter_WashoutGain_Axis1 != 0))
+            if (Extra3_Filter_WashoutGain_Axis1 != 0)
             {
                 Extra3_Filters_Axis1.StartWashout(Extra3_Filter_WashoutGain_Axis1, Extra3_Filter_WashoutReturn_Axis1);
             }
-            else if ((Extra3_Filter_TractionLoss_Axis1 != 0))
+            else if (Extra3_Filter_TractionLoss_Axis1 != 0)
             {
                 Extra3_Filters_Axis1.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis1);
             }
 
             // Smoothing is set up only for a nonzero value. With zero, the Smoothing call in the
             // loop runs on a filter that was never started.
-            if ((Extra3_Filter_Smoothing_Axis1 != 0))
+            if (Extra3_Filter_Smoothing_Axis1 != 0)
             {
                 Extra3_Filters_Axis1.Smoothing_Start(Extra3_Filter_Smoothing_Axis1);
             }
@@ -192,16 +192,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
             // Washout gain takes precedence over traction loss, as for axis 1.
-            if ((Extra3_Filter_WashoutGain_Axis2 != 0))
+            if (Extra3_Filter_WashoutGain_Axis2 != 0)
             {
                 Extra3_Filters_Axis2.StartWashout(Extra3_Filter_WashoutGain_Axis2, Extra3_Filter_WashoutReturn_Axis2);
             }
-            else if ((Extra3_Filter_TractionLoss_Axis2 != 0))
+            else if (Extra3_Filter_TractionLoss_Axis2 != 0)
             {
                 Extra3_Filters_Axis2.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis2);
             }
 
-            if ((Extra3_Filter_Smoothing_Axis2 != 0))
+            if (Extra3_Filter_Smoothing_Axis2 != 0)
             {
                 Extra3_Filters_Axis2.Smoothing_Start(Extra3_Filter_Smoothing_Axis2);
             }
@@ -291,16 +291,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
             // Washout gain takes precedence over traction loss, as for axis 1.
-            if ((Extra3_Filter_WashoutGain_Axis3 != 0))
+            if (Extra3_Filter_WashoutGain_Axis3 != 0)
             {
                 Extra3_Filters_Axis3.StartWashout(Extra3_Filter_WashoutGain_Axis3, Extra3_Filter_WashoutReturn_Axis3);
             }
-            else if ((Extra3_Filter_TractionLoss_Axis3 != 0))
+            else if (Extra3_Filter_TractionLoss_Axis3 != 0)
             {
                 Extra3_Filters_Axis3.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis3);
             }
 
-            if ((Extra3_Filter_Smoothing_Axis3 != 0))
+            if (Extra3_Filter_Smoothing_Axis3 != 0)
             {
                 Extra3_Filters_Axis3.Smoothing_Start(Extra3_Filter_Smoothing_Axis3);
             }
@@ -387,16 +387,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
             // Washout gain takes precedence over traction loss, as for axis 1.
-            if ((Extra3_Filter_WashoutGain_Axis4 != 0))
+            if (Extra3_Filter_WashoutGain_Axis4 != 0)
             {
                 Extra3_Filters_Axis4.StartWashout(Extra3_Filter_WashoutGain_Axis4, Extra3_Filter_WashoutReturn_Axis4);
             }
-            else if ((Extra3_Filter_TractionLoss_Axis4 != 0))
+            else if (Extra3_Filter_TractionLoss_Axis4 != 0)
             {
                 Extra3_Filters_Axis4.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis4);
             }
 
-            if ((Extra3_Filter_Smoothing_Axis4 != 0))
+            if (Extra3_Filter_Smoothing_Axis4 != 0)
             {
                 Extra3_Filters_Axis4.Smoothing_Start(Extra3_Filter_Smoothing_Axis4);
             }
@@ -484,16 +484,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
             // Washout gain takes precedence over traction loss, as for axis 1.
-            if ((Extra3_Filter_WashoutGain_Axis5 != 0))
+            if (Extra3_Filter_WashoutGain_Axis5 != 0)
             {
                 Extra3_Filters_Axis5.StartWashout(Extra3_Filter_WashoutGain_Axis5, Extra3_Filter_WashoutReturn_Axis5);
             }
-            else if ((Extra3_Filter_TractionLoss_Axis5 != 0))
+            else if (Extra3_Filter_TractionLoss_Axis5 != 0)
             {
                 Extra3_Filters_Axis5.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis5);
             }
 
-            if ((Extra3_Filter_Smoothing_Axis5 != 0))
+            if (Extra3_Filter_Smoothing_Axis5 != 0)
             {
                 Extra3_Filters_Axis5.Smoothing_Start(Extra3_Filter_Smoothing_Axis5);
             }
@@ -581,16 +581,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
             // Washout gain takes precedence over traction loss, as for axis 1.
-            if ((Extra3_Filter_WashoutGain_Axis6 != 0))
+            if (Extra3_Filter_WashoutGain_Axis6 != 0)
             {
                 Extra3_Filters_Axis6.StartWashout(Extra3_Filter_WashoutGain_Axis6, Extra3_Filter_WashoutReturn_Axis6);
             }
-            else if ((Extra3_Filter_TractionLoss_Axis6 != 0))
+            else if (Extra3_Filter_TractionLoss_Axis6 != 0)
             {
                 Extra3_Filters_Axis6.StartWashout_TractionLoss(Extra3_Filter_TractionLoss_Axis6);
             }
 
-            if ((Extra3_Filter_Smoothing_Axis6 != 0))
+            if (Extra3_Filter_Smoothing_Axis6 != 0)
             {
                 Extra3_Filters_Axis6.Smoothing_Start(Extra3_Filter_Smoothing_Axis6);
             }

@@ -28,9 +28,9 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 
 			//get filter settings from user form via public variable
 			//and assign to Inputyaw_FilterName for your own code use
-            // The comparison is case-sensitive. Only
-            // the first slot whose assignment is exactly "Heave" supplies the settings. If no slot
-            // matches, the five filter fields keep whatever values they already held.
+            // The comparison is case-sensitive. Only the first slot whose assignment is exactly
+            // "Heave" supplies the settings. If no slot matches, the five filter fields keep
+            // whatever values they already held.
             if (MyForm._AxisAssignments._Axis5DOF1 == "Heave")
             {
                 Heave_Filter_DeadZone_Axis5 = MyForm._AxisAssignments._Axis5_DOF1_Filter_DeadZone;
@@ -81,18 +81,18 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
 			//start washout filters only if not zero
-			if ((Heave_Filter_WashoutGain_Axis5 != 0))
+			if (Heave_Filter_WashoutGain_Axis5 != 0)
 			{
 				// The return value is passed alongside the gain, and only in this mode.
 				Heave_Filters_Axis5.StartWashout(Heave_Filter_WashoutGain_Axis5, Heave_Filter_WashoutReturn_Axis5);
 			}
-			else if ((Heave_Filter_TractionLoss_Axis5 != 0))
+			else if (Heave_Filter_TractionLoss_Axis5 != 0)
 			{
 				Heave_Filters_Axis5.StartWashout_TractionLoss(Heave_Filter_TractionLoss_Axis5);
 			}
 			// Smoothing is started independently of the washout choice, so it can be combined with
 			// either washout mode or with neither.
-			if ((Heave_Filter_Smoothing_Axis5 != 0))
+			if (Heave_Filter_Smoothing_Axis5 != 0)
 			{
 				Heave_Filters_Axis5.Smoothing_Start(Heave_Filter_Smoothing_Axis5);
 			}
@@ -207,15 +207,15 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             }
 
 			//start washout filters only if not zero
-			if ((Heave_Filter_WashoutGain_Axis6 != 0))
+			if (Heave_Filter_WashoutGain_Axis6 != 0)
 			{
 				Heave_Filters_Axis6.StartWashout(Heave_Filter_WashoutGain_Axis6, Heave_Filter_WashoutReturn_Axis6);
 			}
-			else if ((Heave_Filter_TractionLoss_Axis6 != 0))
+			else if (Heave_Filter_TractionLoss_Axis6 != 0)
 			{
 				Heave_Filters_Axis6.StartWashout_TractionLoss(Heave_Filter_TractionLoss_Axis6);
 			}
-			if ((Heave_Filter_Smoothing_Axis6 != 0))
+			if (Heave_Filter_Smoothing_Axis6 != 0)
 			{
 				Heave_Filters_Axis6.Smoothing_Start(Heave_Filter_Smoothing_Axis6);
 			}

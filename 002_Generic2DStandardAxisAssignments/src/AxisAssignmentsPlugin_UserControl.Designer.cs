@@ -4,16 +4,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 	{
 		private double Boundry(double InputValue, int BoundryValue)
 		{
-			if ((BoundryValue != 0))
+			if (BoundryValue != 0)
 			{
-				if ((InputValue < 0))
+				if (InputValue < 0)
 				{
 					if (InputValue < BoundryValue * -0.0001)
 					{
 						InputValue = BoundryValue * -0.0001;
 					}
 				}
-				else if ((InputValue > 0))
+				else if (InputValue > 0)
 				{
 					if (InputValue > BoundryValue * 0.0001)
 					{
@@ -77,16 +77,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                     Roll_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_TractionLoss;
             }
 
-            if ((Roll_Filter_WashoutGain_Axis1 != 0))
+            if (Roll_Filter_WashoutGain_Axis1 != 0)
             {
                 Roll_Filters_Axis1.StartWashout(Roll_Filter_WashoutGain_Axis1, Roll_Filter_WashoutReturn_Axis1);
             }
-            else if ((Roll_Filter_TractionLoss_Axis1 != 0))
+            else if (Roll_Filter_TractionLoss_Axis1 != 0)
             {
                 Roll_Filters_Axis1.StartWashout_TractionLoss(Roll_Filter_TractionLoss_Axis1);
             }
 
-            if ((Roll_Filter_Smoothing_Axis1 != 0))
+            if (Roll_Filter_Smoothing_Axis1 != 0)
             {
                 Roll_Filters_Axis1.Smoothing_Start(Roll_Filter_Smoothing_Axis1);
             }
@@ -170,16 +170,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                     Roll_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_TractionLoss;
             }
 
-            if ((Roll_Filter_WashoutGain_Axis2 != 0))
+            if (Roll_Filter_WashoutGain_Axis2 != 0)
             {
                 Roll_Filters_Axis2.StartWashout(Roll_Filter_WashoutGain_Axis2, Roll_Filter_WashoutReturn_Axis2);
             }
-            else if ((Roll_Filter_TractionLoss_Axis2 != 0))
+            else if (Roll_Filter_TractionLoss_Axis2 != 0)
             {
                 Roll_Filters_Axis2.StartWashout_TractionLoss(Roll_Filter_TractionLoss_Axis2);
             }
 
-            if ((Roll_Filter_Smoothing_Axis2 != 0))
+            if (Roll_Filter_Smoothing_Axis2 != 0)
             {
                 Roll_Filters_Axis2.Smoothing_Start(Roll_Filter_Smoothing_Axis2);
             }
@@ -263,16 +263,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                     Roll_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_TractionLoss;
             }
 
-            if ((Roll_Filter_WashoutGain_Axis3 != 0))
+            if (Roll_Filter_WashoutGain_Axis3 != 0)
             {
                 Roll_Filters_Axis3.StartWashout(Roll_Filter_WashoutGain_Axis3, Roll_Filter_WashoutReturn_Axis3);
             }
-            else if ((Roll_Filter_TractionLoss_Axis3 != 0))
+            else if (Roll_Filter_TractionLoss_Axis3 != 0)
             {
                 Roll_Filters_Axis3.StartWashout_TractionLoss(Roll_Filter_TractionLoss_Axis3);
             }
 
-            if ((Roll_Filter_Smoothing_Axis3 != 0))
+            if (Roll_Filter_Smoothing_Axis3 != 0)
             {
                 Roll_Filters_Axis3.Smoothing_Start(Roll_Filter_Smoothing_Axis3);
             }
@@ -356,16 +356,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
                     Roll_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_TractionLoss;
             }
 
-            if ((Roll_Filter_WashoutGain_Axis4 != 0))
+            if (Roll_Filter_WashoutGain_Axis4 != 0)
             {
                 Roll_Filters_Axis4.StartWashout(Roll_Filter_WashoutGain_Axis4, Roll_Filter_WashoutReturn_Axis4);
             }
-            else if ((Roll_Filter_TractionLoss_Axis4 != 0))
+            else if (Roll_Filter_TractionLoss_Axis4 != 0)
             {
                 Roll_Filters_Axis4.StartWashout_TractionLoss(Roll_Filter_TractionLoss_Axis4);
             }
 
-            if ((Roll_Filter_Smoothing_Axis4 != 0))
+            if (Roll_Filter_Smoothing_Axis4 != 0)
             {
                 Roll_Filters_Axis4.Smoothing_Start(Roll_Filter_Smoothing_Axis4);
             }
