@@ -108,23 +108,21 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             while (Output_Calulations_Running)
             {
-                {
-                    // The input is read fresh each pass, so a change made by another thread shows
-                    // up on the next cycle.
-                    Pitch_Output_Axis3 = _Pitch_Input;
-                    // The dead zone comes first, so washout and smoothing see the value after
-                    // small inputs have been trimmed.
-                    Pitch_Output_Axis3 = Pitch_Filters_Axis3.DeadZone(Pitch_Output_Axis3, Pitch_Filter_DeadZone_Axis3);
-                    // Both washout stages are called on every pass, whichever one
-                    // Start_OutputPitch_Axis3 actually started.
-                    Pitch_Output_Axis3 = Pitch_Filters_Axis3.Washout_SetGet(Pitch_Output_Axis3);
-                    Pitch_Output_Axis3 = Pitch_Filters_Axis3.WashoutTractionLoss_SetGet(Pitch_Output_Axis3);
-                    // Smoothing comes last, so it evens out any steps added by the washout stages.
-                    Pitch_Output_Axis3 = Pitch_Filters_Axis3.Smoothing(Pitch_Output_Axis3);
-                    // Only the finished value is copied to the published field. Readers of
-                    // _OutputPitch_Axis3 never see a half-filtered value through it.
-                    _OutputPitch_Axis3 = Pitch_Output_Axis3;
-                }
+                // The input is read fresh each pass, so a change made by another thread shows
+                // up on the next cycle.
+                Pitch_Output_Axis3 = _Pitch_Input;
+                // The dead zone comes first, so washout and smoothing see the value after
+                // small inputs have been trimmed.
+                Pitch_Output_Axis3 = Pitch_Filters_Axis3.DeadZone(Pitch_Output_Axis3, Pitch_Filter_DeadZone_Axis3);
+                // Both washout stages are called on every pass, whichever one
+                // Start_OutputPitch_Axis3 actually started.
+                Pitch_Output_Axis3 = Pitch_Filters_Axis3.Washout_SetGet(Pitch_Output_Axis3);
+                Pitch_Output_Axis3 = Pitch_Filters_Axis3.WashoutTractionLoss_SetGet(Pitch_Output_Axis3);
+                // Smoothing comes last, so it evens out any steps added by the washout stages.
+                Pitch_Output_Axis3 = Pitch_Filters_Axis3.Smoothing(Pitch_Output_Axis3);
+                // Only the finished value is copied to the published field. Readers of
+                // _OutputPitch_Axis3 never see a half-filtered value through it.
+                _OutputPitch_Axis3 = Pitch_Output_Axis3;
 
                 // Sleep(1) gives up the rest of the time slice. The real period depends on the
                 // Windows timer resolution and is often longer than 1 ms.
@@ -224,18 +222,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             while (Output_Calulations_Running)
             {
-                {
-                    // Each pass starts from the current shared pitch input.
-                    Pitch_Output_Axis4 = _Pitch_Input;
-                    Pitch_Output_Axis4 = Pitch_Filters_Axis4.DeadZone(Pitch_Output_Axis4, Pitch_Filter_DeadZone_Axis4);
-                    // Both washout stages are called every pass. Only the one chosen at start was
-                    // started.
-                    Pitch_Output_Axis4 = Pitch_Filters_Axis4.Washout_SetGet(Pitch_Output_Axis4);
-                    Pitch_Output_Axis4 = Pitch_Filters_Axis4.WashoutTractionLoss_SetGet(Pitch_Output_Axis4);
-                    Pitch_Output_Axis4 = Pitch_Filters_Axis4.Smoothing(Pitch_Output_Axis4);
-                    // The result is published only after the whole chain has run.
-                    _OutputPitch_Axis4 = Pitch_Output_Axis4;
-                }
+                // Each pass starts from the current shared pitch input.
+                Pitch_Output_Axis4 = _Pitch_Input;
+                Pitch_Output_Axis4 = Pitch_Filters_Axis4.DeadZone(Pitch_Output_Axis4, Pitch_Filter_DeadZone_Axis4);
+                // Both washout stages are called every pass. Only the one chosen at start was
+                // started.
+                Pitch_Output_Axis4 = Pitch_Filters_Axis4.Washout_SetGet(Pitch_Output_Axis4);
+                Pitch_Output_Axis4 = Pitch_Filters_Axis4.WashoutTractionLoss_SetGet(Pitch_Output_Axis4);
+                Pitch_Output_Axis4 = Pitch_Filters_Axis4.Smoothing(Pitch_Output_Axis4);
+                // The result is published only after the whole chain has run.
+                _OutputPitch_Axis4 = Pitch_Output_Axis4;
 
                 // The effective period follows the OS timer resolution, not exactly 1 ms.
                 Thread.Sleep(1);
@@ -334,17 +330,15 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             while (Output_Calulations_Running)
             {
-                {
-                    // The latest shared input is read on every pass.
-                    Pitch_Output_Axis5 = _Pitch_Input;
-                    Pitch_Output_Axis5 = Pitch_Filters_Axis5.DeadZone(Pitch_Output_Axis5, Pitch_Filter_DeadZone_Axis5);
-                    // Both washout stages are called every pass, no matter which one was started.
-                    Pitch_Output_Axis5 = Pitch_Filters_Axis5.Washout_SetGet(Pitch_Output_Axis5);
-                    Pitch_Output_Axis5 = Pitch_Filters_Axis5.WashoutTractionLoss_SetGet(Pitch_Output_Axis5);
-                    Pitch_Output_Axis5 = Pitch_Filters_Axis5.Smoothing(Pitch_Output_Axis5);
-                    // Only the fully filtered value is written to the published output.
-                    _OutputPitch_Axis5 = Pitch_Output_Axis5;
-                }
+                // The latest shared input is read on every pass.
+                Pitch_Output_Axis5 = _Pitch_Input;
+                Pitch_Output_Axis5 = Pitch_Filters_Axis5.DeadZone(Pitch_Output_Axis5, Pitch_Filter_DeadZone_Axis5);
+                // Both washout stages are called every pass, no matter which one was started.
+                Pitch_Output_Axis5 = Pitch_Filters_Axis5.Washout_SetGet(Pitch_Output_Axis5);
+                Pitch_Output_Axis5 = Pitch_Filters_Axis5.WashoutTractionLoss_SetGet(Pitch_Output_Axis5);
+                Pitch_Output_Axis5 = Pitch_Filters_Axis5.Smoothing(Pitch_Output_Axis5);
+                // Only the fully filtered value is written to the published output.
+                _OutputPitch_Axis5 = Pitch_Output_Axis5;
 
                 // Yields the CPU. The real cycle time depends on the Windows timer resolution.
                 Thread.Sleep(1);
@@ -443,18 +437,16 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             while (Output_Calulations_Running)
             {
-                {
-                    // Reads the current shared pitch input each cycle.
-                    Pitch_Output_Axis6 = _Pitch_Input;
-                    Pitch_Output_Axis6 = Pitch_Filters_Axis6.DeadZone(Pitch_Output_Axis6, Pitch_Filter_DeadZone_Axis6);
-                    // Both washout stages are called every pass. Only the one chosen at start was
-                    // started.
-                    Pitch_Output_Axis6 = Pitch_Filters_Axis6.Washout_SetGet(Pitch_Output_Axis6);
-                    Pitch_Output_Axis6 = Pitch_Filters_Axis6.WashoutTractionLoss_SetGet(Pitch_Output_Axis6);
-                    Pitch_Output_Axis6 = Pitch_Filters_Axis6.Smoothing(Pitch_Output_Axis6);
-                    // The output is published only after every filter stage has run.
-                    _OutputPitch_Axis6 = Pitch_Output_Axis6;
-                }
+                // Reads the current shared pitch input each cycle.
+                Pitch_Output_Axis6 = _Pitch_Input;
+                Pitch_Output_Axis6 = Pitch_Filters_Axis6.DeadZone(Pitch_Output_Axis6, Pitch_Filter_DeadZone_Axis6);
+                // Both washout stages are called every pass. Only the one chosen at start was
+                // started.
+                Pitch_Output_Axis6 = Pitch_Filters_Axis6.Washout_SetGet(Pitch_Output_Axis6);
+                Pitch_Output_Axis6 = Pitch_Filters_Axis6.WashoutTractionLoss_SetGet(Pitch_Output_Axis6);
+                Pitch_Output_Axis6 = Pitch_Filters_Axis6.Smoothing(Pitch_Output_Axis6);
+                // The output is published only after every filter stage has run.
+                _OutputPitch_Axis6 = Pitch_Output_Axis6;
 
                 // The actual period follows the Windows timer resolution, not exactly 1 ms.
                 Thread.Sleep(1);

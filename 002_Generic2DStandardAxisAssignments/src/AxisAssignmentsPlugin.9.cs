@@ -17,80 +17,78 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
             // earlier run is not carried over.
             Sway_Filters_Axis1 = new Cls_Filters();
 
+            // The slots are checked in order from DOF1 to DOF6, and the first slot named
+            // "Sway" wins; any later duplicate is ignored. The match is case-sensitive: "sway"
+            // does not match.
+            if (MyForm._AxisAssignments._Axis1DOF1 == "Sway") 
             {
-                // The slots are checked in order from DOF1 to DOF6, and the first slot named
-                // "Sway" wins; any later duplicate is ignored. The match is case-sensitive: "sway"
-                // does not match.
-                if (MyForm._AxisAssignments._Axis1DOF1 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis1DOF2 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis1DOF3 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis1DOF4 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis1DOF5 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis1DOF6 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_TractionLoss;
-                }
+                Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF1_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis1DOF2 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF2_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis1DOF3 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF3_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis1DOF4 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF4_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis1DOF5 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF5_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis1DOF6 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis1 = MyForm._AxisAssignments._Axis1_DOF6_Filter_TractionLoss;
+            }
 
-                // Washout gain takes priority: when it is non-zero, the traction-loss setting is
-                // never started, even if it is also non-zero. Traction loss is only started when
-                // washout gain is exactly zero.
-                if (Sway_Filter_WashoutGain_Axis1 != 0) 
-                {
-                    Sway_Filters_Axis1.StartWashout(Sway_Filter_WashoutGain_Axis1, Sway_Filter_WashoutReturn_Axis1);
-                } else if (Sway_Filter_TractionLoss_Axis1 != 0) 
-                {
-                    Sway_Filters_Axis1.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis1);
-                }
-                // Smoothing is armed on its own test, separate from washout and traction loss, so
-                // it can be combined with either of them.
-                if (Sway_Filter_Smoothing_Axis1 != 0) 
-                {
-                    Sway_Filters_Axis1.Smoothing_Start(Sway_Filter_Smoothing_Axis1);
-                }
+            // Washout gain takes priority: when it is non-zero, the traction-loss setting is
+            // never started, even if it is also non-zero. Traction loss is only started when
+            // washout gain is exactly zero.
+            if (Sway_Filter_WashoutGain_Axis1 != 0) 
+            {
+                Sway_Filters_Axis1.StartWashout(Sway_Filter_WashoutGain_Axis1, Sway_Filter_WashoutReturn_Axis1);
+            } else if (Sway_Filter_TractionLoss_Axis1 != 0) 
+            {
+                Sway_Filters_Axis1.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis1);
+            }
+            // Smoothing is armed on its own test, separate from washout and traction loss, so
+            // it can be combined with either of them.
+            if (Sway_Filter_Smoothing_Axis1 != 0) 
+            {
+                Sway_Filters_Axis1.Smoothing_Start(Sway_Filter_Smoothing_Axis1);
             }
 
             // The flag must be set before the thread starts, or the loop condition could be false
             // on its first check and the thread would exit at once.
             Output_Calulations_Running = true;
-            var _with11 = new Thread(OutputSway_Axis1);
+            var Output_Recalculation_Thread = new Thread(OutputSway_Axis1);
             // As a background thread it does not keep the process alive when the host exits, even
             // if the flag is never cleared.
-            _with11.IsBackground = true;
-            _with11.Start();
+            Output_Recalculation_Thread.IsBackground = true;
+            Output_Recalculation_Thread.Start();
         }
 
         /// <summary>
@@ -142,70 +140,68 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             Sway_Filters_Axis2 = new Cls_Filters();
 
+            if (MyForm._AxisAssignments._Axis2DOF1 == "Sway") 
             {
-                if (MyForm._AxisAssignments._Axis2DOF1 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis2DOF2 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis2DOF3 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis2DOF4 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis2DOF5 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis2DOF6 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_TractionLoss;
-                }
-                
-                if (Sway_Filter_WashoutGain_Axis2 != 0) 
-                {
-                    Sway_Filters_Axis2.StartWashout(Sway_Filter_WashoutGain_Axis2, Sway_Filter_WashoutReturn_Axis2);
-                } else if (Sway_Filter_TractionLoss_Axis2 != 0) 
-                {
-                    Sway_Filters_Axis2.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis2);
-                }
-                if (Sway_Filter_Smoothing_Axis2 != 0) 
-                {
-                    Sway_Filters_Axis2.Smoothing_Start(Sway_Filter_Smoothing_Axis2);
-                }
+                Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF1_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis2DOF2 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF2_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis2DOF3 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF3_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis2DOF4 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF4_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis2DOF5 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF5_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis2DOF6 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis2 = MyForm._AxisAssignments._Axis2_DOF6_Filter_TractionLoss;
+            }
+            
+            if (Sway_Filter_WashoutGain_Axis2 != 0) 
+            {
+                Sway_Filters_Axis2.StartWashout(Sway_Filter_WashoutGain_Axis2, Sway_Filter_WashoutReturn_Axis2);
+            } else if (Sway_Filter_TractionLoss_Axis2 != 0) 
+            {
+                Sway_Filters_Axis2.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis2);
+            }
+            if (Sway_Filter_Smoothing_Axis2 != 0) 
+            {
+                Sway_Filters_Axis2.Smoothing_Start(Sway_Filter_Smoothing_Axis2);
             }
 
             // This sets the shared run flag again. It would also restart any axis loop whose
             // thread has not yet seen the flag cleared.
             Output_Calulations_Running = true;
-            var _with12 = new Thread(OutputSway_Axis2);
-            _with12.IsBackground = true;
-            _with12.Start();
+            var Output_Recalculation_Thread = new Thread(OutputSway_Axis2);
+            Output_Recalculation_Thread.IsBackground = true;
+            Output_Recalculation_Thread.Start();
         }
 
         /// <summary>
@@ -239,68 +235,66 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             Sway_Filters_Axis3 = new Cls_Filters();
 
+            if (MyForm._AxisAssignments._Axis3DOF1 == "Sway") 
             {
-                if (MyForm._AxisAssignments._Axis3DOF1 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis3DOF2 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis3DOF3 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis3DOF4 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis3DOF5 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis3DOF6 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_TractionLoss;
-                }
+                Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF1_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis3DOF2 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF2_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis3DOF3 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF3_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis3DOF4 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF4_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis3DOF5 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF5_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis3DOF6 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis3 = MyForm._AxisAssignments._Axis3_DOF6_Filter_TractionLoss;
+            }
 
-                if (Sway_Filter_WashoutGain_Axis3 != 0) 
-                {
-                    Sway_Filters_Axis3.StartWashout(Sway_Filter_WashoutGain_Axis3, Sway_Filter_WashoutReturn_Axis3);
-                } else if (Sway_Filter_TractionLoss_Axis3 != 0) 
-                {
-                    Sway_Filters_Axis3.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis3);
-                }
-                if (Sway_Filter_Smoothing_Axis3 != 0) 
-                {
-                    Sway_Filters_Axis3.Smoothing_Start(Sway_Filter_Smoothing_Axis3);
-                }
+            if (Sway_Filter_WashoutGain_Axis3 != 0) 
+            {
+                Sway_Filters_Axis3.StartWashout(Sway_Filter_WashoutGain_Axis3, Sway_Filter_WashoutReturn_Axis3);
+            } else if (Sway_Filter_TractionLoss_Axis3 != 0) 
+            {
+                Sway_Filters_Axis3.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis3);
+            }
+            if (Sway_Filter_Smoothing_Axis3 != 0) 
+            {
+                Sway_Filters_Axis3.Smoothing_Start(Sway_Filter_Smoothing_Axis3);
             }
 
             Output_Calulations_Running = true;
-            var _with13 = new Thread(OutputSway_Axis3);
-            _with13.IsBackground = true;
-            _with13.Start();
+            var Output_Recalculation_Thread = new Thread(OutputSway_Axis3);
+            Output_Recalculation_Thread.IsBackground = true;
+            Output_Recalculation_Thread.Start();
         }
 
         /// <summary>
@@ -334,68 +328,66 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
         {
             Sway_Filters_Axis4 = new Cls_Filters();
 
+            if (MyForm._AxisAssignments._Axis4DOF1 == "Sway") 
             {
-                if (MyForm._AxisAssignments._Axis4DOF1 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis4DOF2 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis4DOF3 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis4DOF4 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis4DOF5 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
-                } else if (MyForm._AxisAssignments._Axis4DOF6 == "Sway") 
-                {
-                    Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
-                    Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;
-                    Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_Smoothing;
-                    Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutReturn;
-                    Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_TractionLoss;
-                }
+                Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF1_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis4DOF2 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF2_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis4DOF3 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF3_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis4DOF4 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF4_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis4DOF5 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF5_Filter_TractionLoss;
+            } else if (MyForm._AxisAssignments._Axis4DOF6 == "Sway") 
+            {
+                Sway_Filter_DeadZone_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_DeadZone;
+                Sway_Filter_WashoutGain_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutGain;
+                Sway_Filter_Smoothing_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_Smoothing;
+                Sway_Filter_WashoutReturn_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_WashoutReturn;
+                Sway_Filter_TractionLoss_Axis4 = MyForm._AxisAssignments._Axis4_DOF6_Filter_TractionLoss;
+            }
 
-                if (Sway_Filter_WashoutGain_Axis4 != 0) 
-                {
-                    Sway_Filters_Axis4.StartWashout(Sway_Filter_WashoutGain_Axis4, Sway_Filter_WashoutReturn_Axis4);
-                } else if (Sway_Filter_TractionLoss_Axis4 != 0) 
-                {
-                    Sway_Filters_Axis4.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis4);
-                }
-                if (Sway_Filter_Smoothing_Axis4 != 0) 
-                {
-                    Sway_Filters_Axis4.Smoothing_Start(Sway_Filter_Smoothing_Axis4);
-                }
+            if (Sway_Filter_WashoutGain_Axis4 != 0) 
+            {
+                Sway_Filters_Axis4.StartWashout(Sway_Filter_WashoutGain_Axis4, Sway_Filter_WashoutReturn_Axis4);
+            } else if (Sway_Filter_TractionLoss_Axis4 != 0) 
+            {
+                Sway_Filters_Axis4.StartWashout_TractionLoss(Sway_Filter_TractionLoss_Axis4);
+            }
+            if (Sway_Filter_Smoothing_Axis4 != 0) 
+            {
+                Sway_Filters_Axis4.Smoothing_Start(Sway_Filter_Smoothing_Axis4);
             }
 
             Output_Calulations_Running = true;
-            var _with14 = new Thread(OutputSway_Axis4);
-            _with14.IsBackground = true;
-            _with14.Start();
+            var Output_Recalculation_Thread = new Thread(OutputSway_Axis4);
+            Output_Recalculation_Thread.IsBackground = true;
+            Output_Recalculation_Thread.Start();
         }
 
         /// <summary>
