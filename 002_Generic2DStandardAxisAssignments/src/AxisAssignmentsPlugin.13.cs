@@ -88,7 +88,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 			Output_Calulations_Running = true;
 			// IsBackground lets the process exit while the loop is still running, without anyone
 			// having to clear the flag first.
-			new Thread((ThreadStart) OutputExtra1_Axis5) { IsBackground = true }.Start();
+			new Thread(OutputExtra1_Axis5) { IsBackground = true }.Start();
 		}
 
 		/// <summary>
@@ -197,7 +197,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 			// This is a shared flag, so clearing it stops this thread along with every other
 			// output thread.
 			Output_Calulations_Running = true;
-			new Thread((ThreadStart) OutputExtra1_Axis6) { IsBackground = true }.Start();
+			new Thread(OutputExtra1_Axis6) { IsBackground = true }.Start();
 		}
 
 		/// <summary>
@@ -293,7 +293,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 			// Shared flag: setting it here does not restart threads that have already exited their
 			// loops.
 			Output_Calulations_Running = true;
-			new Thread((ThreadStart) OutputExtra2_Axis1) { IsBackground = true }.Start();
+			new Thread(OutputExtra2_Axis1) { IsBackground = true }.Start();
 		}
 
 		/// <summary>
@@ -385,7 +385,7 @@ namespace Generic2DStandard_AxisAssignmentsPlugin
 				Extra2_Filters_Axis2.Smoothing_Start(Extra2_Filter_Smoothing_Axis2);
 			}
 			Output_Calulations_Running = true;
-			new Thread((ThreadStart) OutputExtra2_Axis2) { IsBackground = true }.Start();
+			new Thread(OutputExtra2_Axis2) { IsBackground = true }.Start();
 		}
 
 		/// <summary>
