@@ -35,23 +35,23 @@ namespace Log
                 ret += "GameName                 Sessions     TimeTotals" + "\r\n";
                 ret += "---------------------------------------------------------------------" + "\r\n";
 
-                var tmp = new StreamReader(SavePath_LogPath);
-                var tmp2 = tmp.ReadToEnd();
+                var reader = new StreamReader(SavePath_LogPath);
+                var logText = reader.ReadToEnd();
                 System.Collections.ArrayList datas = new System.Collections.ArrayList();
                 System.Collections.ArrayList games = new System.Collections.ArrayList();
                 System.Collections.ArrayList erros = new System.Collections.ArrayList();
                 int erroCount = 0;
                 // Splitting a CRLF file on '\r' leaves a leading '\n' on each later line; the
                 // blank check below accounts for those fragments.
-                String[] lines = tmp2.Split('\r');
-                tmp.Close();
+                String[] lines = logText.Split('\r');
+                reader.Close();
                 if (lines.Count() > 0)
                 {
                     //Procura os jogos que foram registados
                     for (int x = 0; x <= lines.Count() - 1; x++)
                     {
-                        var tmp3 = lines[x].Replace("\r\n", "");
-                        String[] row = tmp3.Split(',');
+                        var line = lines[x].Replace("\r\n", "");
+                        String[] row = line.Split(',');
                         // Exactly six comma-separated fields are required; the second field is
                         // never checked.
                         if (row.Count() == 6)
@@ -113,13 +113,13 @@ namespace Log
                             catch(Exception ex)
                             {
                                 erroCount++;
-                                erros.Add(lines[x].ToString());
+                                erros.Add(lines[x]);
                             }
                         }
-                        else if (lines[x].ToString().Replace("\n", "") != "")
+                        else if (lines[x].Replace("\n", "") != "")
                         {
                             erroCount++;
-                            erros.Add(lines[x].ToString());
+                            erros.Add(lines[x]);
                         }
                     }
                     //Procura o record dos jogos
@@ -135,18 +135,18 @@ namespace Log
                             {
                                 try
                                 {
-                                    var tmp3 = datas[k].ToString().Split(',');
+                                    var fields = datas[k].ToString().Split(',');
                                     // Matches by exact game name, so names differing only in case
                                     // or spacing are reported separately.
-                                    if (tmp3[2].Replace(" GameName:", "") == games[j].ToString())
+                                    if (fields[2].Replace(" GameName:", "") == games[j].ToString())
                                     {
                                         open++;
                                         // These fields already passed the numeric checks above; a
                                         // conversion failure here still records the entry as a bad
                                         // one.
-                                        hours += Conversions.ToInteger(tmp3[3].Replace("Hours:", ""));
-                                        minutes += Conversions.ToInteger(tmp3[4].Replace("Minutes:", ""));
-                                        seconds += Conversions.ToInteger(tmp3[5].Replace("Seconds:", ""));
+                                        hours += Conversions.ToInteger(fields[3].Replace("Hours:", ""));
+                                        minutes += Conversions.ToInteger(fields[4].Replace("Minutes:", ""));
+                                        seconds += Conversions.ToInteger(fields[5].Replace("Seconds:", ""));
                                     }
                                 }
                                 catch (Exception ex)
